@@ -1,18 +1,21 @@
+Imports System.Configuration
 Imports System.IO
 Imports Zenvitor.CommUtilities
 
 Public Class frmLangMerge
 
-	Dim dir = "E:\Zenvitor\Source\windows\HeicConverter\bin\Debug\Lang"
-	Dim dir_converter = "E:\Zenvitor\Source\windows\VideoConverterStudio\trunk\src\bin\Debug\lang"
-	Dim dir_mirror = "C:\Program Files (x86)\Zenvitor\ApowerMirror\Lang"
-	Dim dir_capture = "C:\Program Files (x86)\Zenvitor\Zenvitor Screen Capture Pro\Lang"
+	' The program's own Lang folder, with the key files and extra translations in its keys folder.
+	Dim dir = Path.Combine(Application.StartupPath, "Lang")
+	' The other products' language folders come from the .exe.config.
+	Dim dir_converter = ConfigurationManager.AppSettings("LangMergeConverterDir")
+	Dim dir_mirror = ConfigurationManager.AppSettings("LangMergeMirrorDir")
+	Dim dir_capture = ConfigurationManager.AppSettings("LangMergeCaptureDir")
 
-	Dim key_mirro = "E:\Zenvitor\Source\windows\HeicConverter\bin\Debug\Lang\keys\mirror.txt"
-	Dim key_converter = "E:\Zenvitor\Source\windows\HeicConverter\bin\Debug\Lang\keys\converter.txt"
-	Dim key_capture = "E:\Zenvitor\Source\windows\HeicConverter\bin\Debug\Lang\keys\capture.txt"
+	Dim key_mirro = Path.Combine(dir, "keys", "mirror.txt")
+	Dim key_converter = Path.Combine(dir, "keys", "converter.txt")
+	Dim key_capture = Path.Combine(dir, "keys", "capture.txt")
 
-	Dim additional_translate_dir = "E:\Zenvitor\Source\windows\HeicConverter\bin\Debug\Lang\keys"
+	Dim additional_translate_dir = Path.Combine(dir, "keys")
 
 
 	Private Sub frmLangMerge_Load(sender As Object, e As EventArgs) Handles MyBase.Load

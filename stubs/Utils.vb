@@ -11,7 +11,7 @@ Public Class Utils
     Public Shared Sub OpenFile(file As String)
         Try
             If Environment.OSVersion.Platform = PlatformID.Unix Then
-                Process.Start("xdg-open", """" & file & """")
+                Process.Start(New ProcessStartInfo("xdg-open", """" & file & """") With {.UseShellExecute = False})
             Else
                 Process.Start(file)
             End If
