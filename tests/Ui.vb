@@ -8,8 +8,8 @@ Imports System.Threading
 ''' modal windows from the test thread. Desktop openings go to a recording xdg-open.
 ''' </summary>
 Public NotInheritable Class Ui
-    Private Shared ReadOnly m_anchor As Control = Start()
     Private Shared ReadOnly m_opened As String = Path.Combine(Path.GetTempPath(), "heic-tests-opened.txt")
+    Private Shared ReadOnly m_anchor As Control = Start()
 
     Private Shared Function Start() As Control
         ' xdg-open found first on PATH writes what it is asked to open.
