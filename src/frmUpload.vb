@@ -49,7 +49,8 @@ Public Class frmUpload
                                              Me.picThumb.Image = image
                                          End Sub))
                 End Sub
-            bw.RunWorkerAsync()
+            ' Started once the window has a handle, since the worker's Invoke needs one.
+            AddHandler Me.HandleCreated, Sub() bw.RunWorkerAsync()
         End If
 
 

@@ -51,7 +51,7 @@ Public NotInheritable Class Ui
         Dim deadline = Now.AddSeconds(seconds)
         Do
             Dim result = Run(probe)
-            If result IsNot Nothing AndAlso Not result.Equals(False) Then Return result
+            If result IsNot Nothing AndAlso Not result.Equals(False) AndAlso Not result.Equals("") Then Return result
             If Now > deadline Then Throw New TimeoutException()
             Thread.Sleep(50)
         Loop
