@@ -7,7 +7,6 @@ Public Class AddTests
     Private ReadOnly m_main As frmMain
 
     Public Sub New()
-        Config.AppLanguage = "English"
         m_main = Ui.ShowMain()
     End Sub
 

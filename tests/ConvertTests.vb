@@ -8,7 +8,6 @@ Public Class ConvertTests
     Private ReadOnly m_output As String = Path.Combine(Path.GetTempPath(), "heic-tests", Guid.NewGuid().ToString("N"))
 
     Public Sub New()
-        Config.AppLanguage = "English"
         Config.ConvertOutputFolder = m_output
         Config.ConvertKeepExif = True
         Config.ConvertQuality = 90

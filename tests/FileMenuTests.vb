@@ -8,7 +8,6 @@ Public Class FileMenuTests
     Private ReadOnly m_file As String = Ui.Sample("plain.heic")
 
     Public Sub New()
-        Config.AppLanguage = "English"
         m_main = Ui.ShowMain()
         Ui.Drop(m_main.lvItems, m_file)
         Ui.WaitFor(Function() m_main.lvItems.Items.Count = 1)

@@ -9,7 +9,6 @@ Public Class HelpMenuTests
     Private ReadOnly m_main As frmMain
 
     Public Sub New()
-        Config.AppLanguage = "English"
         m_main = Ui.ShowMain()
         Ui.Opened()
     End Sub
@@ -61,6 +60,9 @@ Public Class HelpMenuTests
 
     <Fact>
     Public Sub CheckForUpdates_AnswersFromTheConfiguredAddress()
+        ' Lets the silent check of the window's start fail first, with no server yet.
+        Ui.Run(Sub() Application.DoEvents())
+        Threading.Thread.Sleep(1000)
         Using server = New HttpListener()
             server.Prefixes.Add("http://localhost:8461/")
             server.Start()

@@ -7,7 +7,6 @@ Public Class MainWindowTests
     Private ReadOnly m_main As frmMain
 
     Public Sub New()
-        Config.AppLanguage = "English"
         m_main = Ui.ShowMain()
     End Sub
 

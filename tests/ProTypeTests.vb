@@ -10,10 +10,8 @@ Public Class ProTypeTests
     Private ReadOnly m_output As String = Path.Combine(Path.GetTempPath(), "heic-tests", Guid.NewGuid().ToString("N"))
 
     Public Sub New()
-        Config.AppLanguage = "English"
-        Config.AppType = "pro"
         Config.ConvertOutputFolder = m_output
-        m_main = Ui.ShowMain()
+        m_main = Ui.ShowMain("pro")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -21,6 +21,7 @@ Public NotInheritable Class Ui
         Dim anchor As Control = Nothing
         Dim ready = New ManualResetEventSlim()
         Dim loop_thread = New Thread(Sub()
+                                         AddHandler Application.ThreadException, Sub(sender, e) Console.Error.WriteLine(e.Exception)
                                          anchor = New Control()
                                          anchor.CreateControl()
                                          ready.Set()
@@ -77,9 +78,11 @@ Public NotInheritable Class Ui
     End Function
 
     ''' <summary>
-    ''' Opens a new main window, as the program starts it.
+    ''' Opens a new main window, as the program starts it, in English and of the given type.
     ''' </summary>
-    Public Shared Function ShowMain() As frmMain
+    Public Shared Function ShowMain(Optional type As String = "free") As frmMain
+        Config.AppLanguage = "English"
+        Config.AppType = type
         Return Run(Function()
                        Dim main = New frmMain()
                        main.Show()
