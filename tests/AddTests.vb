@@ -2,17 +2,7 @@
 ''' Add files and Add a folder, through the program's dialogs.
 ''' </summary>
 Public Class AddTests
-    Implements IDisposable
-
-    Private ReadOnly m_main As frmMain
-
-    Public Sub New()
-        m_main = Ui.ShowMain()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Run(Sub() m_main.Dispose())
-    End Sub
+    Inherits MainWindowTest
 
     ''' <summary>
     ''' Answers the open dialog: optionally types a file name, then presses its accept button.

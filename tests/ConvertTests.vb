@@ -2,21 +2,14 @@
 ''' Convert (through frmMain) and the HEIC rules it rests on.
 ''' </summary>
 Public Class ConvertTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private ReadOnly m_main As frmMain
     Private ReadOnly m_output As String = Path.Combine(Path.GetTempPath(), "heic-tests", Guid.NewGuid().ToString("N"))
 
     Public Sub New()
         Config.ConvertOutputFolder = m_output
         Config.ConvertKeepExif = True
         Config.ConvertQuality = 90
-        m_main = Ui.ShowMain()
-        Ui.Opened()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Run(Sub() m_main.Dispose())
     End Sub
 
     Private Shared Function HasExif(jpeg As String) As Boolean

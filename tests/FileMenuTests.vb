@@ -2,22 +2,15 @@
 ''' The list's popup menu: Share, Edit, Send to phone, Open folder and Properties.
 ''' </summary>
 Public Class FileMenuTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private ReadOnly m_main As frmMain
     Private ReadOnly m_file As String = Ui.Sample("plain.heic")
 
     Public Sub New()
-        m_main = Ui.ShowMain()
         Ui.Drop(m_main.lvItems, m_file)
         Ui.WaitFor(Function() m_main.lvItems.Items.Count = 1)
         Ui.Run(Sub() m_main.lvItems.Items(0).Selected = True)
         Ui.Opened()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Config.AppLanguage = "English"
-        Ui.Run(Sub() m_main.Dispose())
     End Sub
 
     <Fact>

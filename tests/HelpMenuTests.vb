@@ -4,18 +4,7 @@ Imports System.Net
 ''' The Help menu: support page, feedback, update check and About.
 ''' </summary>
 Public Class HelpMenuTests
-    Implements IDisposable
-
-    Private ReadOnly m_main As frmMain
-
-    Public Sub New()
-        m_main = Ui.ShowMain()
-        Ui.Opened()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Run(Sub() m_main.Dispose())
-    End Sub
+    Inherits MainWindowTest
 
     <Fact>
     Public Sub Support_And_About_ShowTheProductPages()

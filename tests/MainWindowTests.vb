@@ -2,17 +2,7 @@
 ''' Start, the file list, the settings and the language menu, through frmMain.
 ''' </summary>
 Public Class MainWindowTests
-    Implements IDisposable
-
-    Private ReadOnly m_main As frmMain
-
-    Public Sub New()
-        m_main = Ui.ShowMain()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Run(Sub() m_main.Dispose())
-    End Sub
+    Inherits MainWindowTest
 
     Private Function Rows() As String()
         Return Ui.Run(Function() m_main.lvItems.Items.Cast(Of lvItem).Select(Function(i) i.SubItems(1).Text).ToArray())

@@ -4,25 +4,23 @@ Imports Zenvitor.CommUtilities.Native.Passport
 ''' The pro type: account and message buttons, the limits window and the watermark.
 ''' </summary>
 Public Class ProTypeTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private ReadOnly m_main As frmMain
     Private ReadOnly m_output As String = Path.Combine(Path.GetTempPath(), "heic-tests", Guid.NewGuid().ToString("N"))
 
     Public Sub New()
+        MyBase.New("pro")
         Config.ConvertOutputFolder = m_output
-        m_main = Ui.ShowMain("pro")
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Config.AppType = "free"
+    Public Overrides Sub Dispose()
         Passport.Instance.IsActive = False
         Ui.Run(Sub()
                    For Each window In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Owner Is m_main OrElse f.Text = "Limits").ToList()
                        window.Dispose()
                    Next
-                   m_main.Dispose()
                End Sub)
+        MyBase.Dispose()
     End Sub
 
     <Fact>

@@ -119,3 +119,22 @@ Public NotInheritable Class Ui
         Post(Sub() GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args}))
     End Sub
 End Class
+
+''' <summary>
+''' A main window opened, as the program starts it, for each test and disposed after it (closing it
+''' would end the process).
+''' </summary>
+Public MustInherit Class MainWindowTest
+    Implements IDisposable
+
+    Protected ReadOnly m_main As frmMain
+
+    Protected Sub New(Optional type As String = "free")
+        m_main = Ui.ShowMain(type)
+        Ui.Opened()
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Ui.Run(Sub() m_main.Dispose())
+    End Sub
+End Class
