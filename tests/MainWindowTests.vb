@@ -90,20 +90,32 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Settings_AreBackAfterANewStart()
+        ' A new user: the runner's settings file has never been written.
+        Dim local = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+        For Each settings In Directory.GetDirectories(local).SelectMany(Function(d) Directory.GetDirectories(d, AppDomain.CurrentDomain.FriendlyName & "_*"))
+            Directory.Delete(settings, True)
+        Next
+        Global.HeicConverter.My.MySettings.Default.Reload()
+        Ui.Run(Sub() m_main.checkboxKeepExif.Checked = False)
+        Global.HeicConverter.My.MySettings.Default.Reload()
+        Assert.Equal({"English", "free", "90"}, {Config.AppLanguage, Config.AppType, CStr(Config.ConvertQuality)})
+
         Dim folder = Path.Combine(Path.GetTempPath(), "heic-tests-output")
-        Ui.Run(Sub()
-                   m_main.nudQuality.Value = 70
-                   m_main.checkboxKeepExif.Checked = False
-               End Sub)
+        Ui.Run(Sub() m_main.nudQuality.Value = 70)
         Config.ConvertOutputFolder = folder
         Global.HeicConverter.My.MySettings.Default.Reload()
 
-        Dim restarted = Ui.ShowMain()
+        Dim restarted = Ui.Run(Function()
+                                   Dim main = New frmMain()
+                                   main.Show()
+                                   Return main
+                               End Function)
         Try
             Ui.Run(Sub()
                        Assert.Equal(70D, restarted.nudQuality.Value)
                        Assert.False(restarted.checkboxKeepExif.Checked)
                        Assert.Equal(folder, restarted.txtOutput.Text)
+                       Assert.Equal({False, True}, restarted.LanguageToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem).Select(Function(e) e.Checked))
                    End Sub)
         Finally
             Ui.Run(Sub()
