@@ -105,11 +105,7 @@ Public Class MainWindowTests
         Config.ConvertOutputFolder = folder
         Global.HeicConverter.My.MySettings.Default.Reload()
 
-        Dim restarted = Ui.Run(Function()
-                                   Dim main = New frmMain()
-                                   main.Show()
-                                   Return main
-                               End Function)
+        Dim restarted = Ui.StartMain()
         Try
             Ui.Run(Sub()
                        Assert.Equal(70D, restarted.nudQuality.Value)

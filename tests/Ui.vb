@@ -83,6 +83,13 @@ Public NotInheritable Class Ui
     Public Shared Function ShowMain(Optional type As String = "free") As frmMain
         Config.AppLanguage = "English"
         Config.AppType = type
+        Return StartMain()
+    End Function
+
+    ''' <summary>
+    ''' Opens a new main window, as the program starts it, with the settings as they are stored.
+    ''' </summary>
+    Public Shared Function StartMain() As frmMain
         Return Run(Function()
                        Dim main = New frmMain()
                        main.Show()
