@@ -409,6 +409,7 @@ Partial Class frmMain
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.m_drag_tips.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
+        Me.m_drag_tips.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.m_drag_tips.Location = New System.Drawing.Point(63, 105)
         Me.m_drag_tips.Name = "m_drag_tips"
         Me.m_drag_tips.Size = New System.Drawing.Size(430, 244)

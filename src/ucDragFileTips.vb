@@ -5,28 +5,11 @@ Public Class ucDragFileTips
         InitializeComponent()
         Dock = DockStyle.Fill
         AllowDrop = True
-
-        ' Wired here, not in OnLoad: Mono raises Load again whenever the handle is recreated (as
-        ' frmMain's BorderStyle change does), which would add every handler twice.
-        AddHandler btnAddFiles.Click, Sub(ss, ee)
-                                          RaiseEvent OnEventAddFiles(ss, ee)
-                                      End Sub
-
-        ' Children take drags over their own area, so each forwards to the same events. The sender
-        ' is the control hit, not always Me.
-        For Each c As Control In {Me, lblTitle, btnAddFiles}
-            AddHandler c.DragDrop, Sub(ss, ee)
-                                       RaiseEvent OnEventDragDrop(ss, ee)
-                                   End Sub
-
-            AddHandler c.DragEnter, Sub(ss, ee)
-                                        RaiseEvent OnEventDragEnter(ss, ee)
-                                    End Sub
-        Next
     End Sub
 
     Public Sub UpdateLanguageText()
         Font = Fonts.Font12
+        lblTitle.MaximumSize = Size.Empty
         lblTitle.Font = Fonts.Font22Bold
         lblTitle.Text = Lang.Get("DragFiles", False, False)
 
@@ -48,6 +31,22 @@ Public Class ucDragFileTips
         MyBase.OnLoad(e)
 
         OnResize(e)
+
+        AddHandler btnAddFiles.Click, Sub(ss, ee)
+                                          RaiseEvent OnEventAddFiles(ss, ee)
+                                      End Sub
+
+        ' Children take drags over their own area, so each forwards to the same events. The sender
+        ' is the control hit, not always Me.
+        For Each c As Control In {Me, lblTitle, btnAddFiles}
+            AddHandler c.DragDrop, Sub(ss, ee)
+                                       RaiseEvent OnEventDragDrop(ss, ee)
+                                   End Sub
+
+            AddHandler c.DragEnter, Sub(ss, ee)
+                                        RaiseEvent OnEventDragEnter(ss, ee)
+                                    End Sub
+        Next
     End Sub
 
     Protected Overrides Sub OnResize(e As EventArgs)

@@ -82,6 +82,13 @@ Public Class MainWindowTests
             Assert.Equal(1, changes)
             Global.HeicConverter.My.MySettings.Default.Reload()
             Assert.Equal("Chinese", Config.AppLanguage)
+
+            ' The switched title is as high as in a window started in Chinese.
+            Dim started = Ui.StartMain()
+            Ui.Run(Sub()
+                       Assert.Equal(started.m_drag_tips.lblTitle.Height, m_main.m_drag_tips.lblTitle.Height)
+                       started.Dispose()
+                   End Sub)
         Finally
             RemoveHandler Config.OnLanguageChanged, counter
             Config.AppLanguage = "English"
