@@ -85,10 +85,12 @@ Public Class MainWindowTests
 
             ' The switched title is as high as in a window started in Chinese.
             Dim started = Ui.StartMain()
-            Ui.Run(Sub()
-                       Assert.Equal(started.m_drag_tips.lblTitle.Height, m_main.m_drag_tips.lblTitle.Height)
-                       started.Dispose()
-                   End Sub)
+            Dim heights = Ui.Run(Function()
+                                     Dim both = {started.m_drag_tips.lblTitle.Height, m_main.m_drag_tips.lblTitle.Height}
+                                     started.Dispose()
+                                     Return both
+                                 End Function)
+            Assert.Equal(heights(0), heights(1))
         Finally
             RemoveHandler Config.OnLanguageChanged, counter
             Config.AppLanguage = "English"
