@@ -64,6 +64,8 @@ Public Class frmLangMerge
 
 		Dim content = File.ReadAllText(filepath)
 		For Each kv In keys
+			kv = kv.Trim()
+			If kv = "" Then Continue For
 			Dim keyname = ""
 			If kv.Contains("=") Then
 				' A line such as "old=New" renames the entry; text after a second "=" is dropped.
@@ -83,7 +85,6 @@ Public Class frmLangMerge
 				' For example, "video_format" becomes "Video Format", then "VideoFormat".
 				newkey = Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(newkey).Replace(" ", "").Trim()
 			End If
-			' A blank line in a key file leaves an empty key, and Substring throws here.
 			newkey = newkey.Substring(0, 1).ToUpper() & newkey.Substring(1)
 
 			item = item.Replace(String.Format("name=""{0}""", kv), String.Format("name=""{0}""", newkey))

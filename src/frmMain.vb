@@ -335,11 +335,10 @@ Public Class frmMain
             btnConvert.Left = ClientSize.Width - btnConvert.Width - Config.MarginWindow
             ' btnConvert is placed first because every control in the bottom rows is positioned
             ' from it, and the list height is then derived from the checkbox top.
-            btnConvert.Top = mainStatus.Top - btnConvert.Height - Config.MarginWindow
-
             btnConvert.Height = DpiHelper.GetScaledValue(25)
             btnOpenFolder.Height = DpiHelper.GetScaledValue(25)
             btnBrowse.Height = DpiHelper.GetScaledValue(25)
+            btnConvert.Top = mainStatus.Top - btnConvert.Height - Config.MarginWindow
 
 
             lblOutput.Left = Config.MarginWindow
@@ -669,10 +668,10 @@ Public Class frmMain
                                         Next
                                         Dim index = 1
                                         For Each item As lvItem In lvItems.Items
-                                            item.Status = enumConvertedStatus.Converting
                                             If m_cancel_token.IsCancellationRequested Then
                                                 Exit For
                                             End If
+                                            item.Status = enumConvertedStatus.Converting
 
                                             ss.Progress = index
                                             ss.Description = String.Format("{0}: {1}/{2}, {3}", Lang.Get("Converting"), index, lvItems.Items.Count, item.FileName)

@@ -32,8 +32,8 @@ Public Class frmUploadProcess
         Me.btnCancel.Top = Config.MarginWindow
 
         Me.progressBar.Left = Config.MarginWindow
-        Me.progressBar.Top = Me.btnCancel.Top + (Me.btnCancel.Height - Me.progressBar.Height) / 2
         Me.progressBar.Height = Zenvitor.CommUtilities.DpiHelper.GetScaledValue(20)
+        Me.progressBar.Top = Me.btnCancel.Top + (Me.btnCancel.Height - Me.progressBar.Height) / 2
 
         Me.progressBar.Width = Me.btnCancel.Left - Me.progressBar.Left - Config.MarginControl
 
