@@ -325,8 +325,8 @@ Public Class frmMain
 
 
             lvItems.Columns(1).Text = Lang.GetComm("FileName")
-            lvItems.Columns(2).Text = (Lang.GetComm("Size"))
-            lvItems.Columns(0).Text = (Lang.GetComm("Status"))
+            lvItems.Columns(2).Text = Lang.GetComm("Size")
+            lvItems.Columns(0).Text = Lang.GetComm("Status")
 
             '---------------------------------------------------
             '刷新用到的外部控件布局
@@ -412,7 +412,7 @@ Public Class frmMain
     End Function
 
     Private Function GetCommUrlInfo() As CommUrlInfo
-        Dim url_info = New CommUrlInfo() With {
+        Return New CommUrlInfo() With {
         .Home = Config.AppInfo.ProductUrl,
         .Order = Config.AppInfo.StoreUrl,
         .Renew = Config.AppInfo.StoreUrl,
@@ -420,7 +420,6 @@ Public Class frmMain
         .FAQ = Config.AppInfo.FAQUrl,
         .Support = Config.AppInfo.SupportUrl
         }
-        Return url_info
     End Function
 
     Private Function GetCommAppNativeInfo() As Native.CommAppInfo
@@ -445,7 +444,7 @@ Public Class frmMain
     Private Function GetCommProductNativeInfo() As Native.CommProductInfo
         Try
             Dim comm_product As CommProduct.CommProductInfo = ProductInfo
-            Dim comm_app = New Native.CommProductInfo() With {
+            Return New Native.CommProductInfo() With {
                 .HomeUrl = comm_product.HomeUrl,
                 .ProductUrl = comm_product.ProductUrl,
                 .ForumUrl = comm_product.ForumUrl,
@@ -453,7 +452,6 @@ Public Class frmMain
                 .SupportUrl = comm_product.SupportUrl,
                 .StoreUrl = comm_product.StoreUrl
             }
-            Return comm_app
         Catch ex As Exception
             Return Nothing
         End Try
@@ -461,10 +459,9 @@ Public Class frmMain
 
     Private Function GetCommWindowNativeInfo() As Native.CommWindowInfo
         Try
-            Dim comm_win = New Native.CommWindowInfo() With {
+            Return New Native.CommWindowInfo() With {
                 .Icon = Me.Icon
             }
-            Return comm_win
         Catch
             Return Nothing
         End Try

@@ -53,7 +53,7 @@ Public Class frmProcessing
         MyBase.OnLoad(e)
 
         Me.Icon = My.Resources.icon
-        Me.btnCancel.Text = Lang.[Get]("Cancel", False, False)
+        Me.btnCancel.Text = Lang.Get("Cancel", False, False)
         Me.progressBar.Height = DpiHelper.GetScaledValue(30, DpiHelper.ScaleXY.XY)
         Me.progressBar.Left = Config.MarginWindow * 2
         Me.progressBar.Top = Config.MarginWindow * 2
